@@ -98,7 +98,7 @@ Public Class CareDesk_PendingProcedure
     End Sub
     Private Sub RunScript(Script As String)
         'Registers a client script block to run on the page
-        ScriptManager.RegisterClientScriptBlock(Me, Me.GetType(), DateTime.Now.ToString("yyyyMMddHHmmss"), Script, True)
+        ScriptManager.RegisterClientScriptBlock(Me, Me.GetType(), Guid.NewGuid().ToString(), Script, True)
     End Sub
     <System.Web.Services.WebMethod()> _
     Public Shared Function LoadPendingRequest(paramData As Dictionary(Of String, String)) As String
@@ -247,7 +247,7 @@ Public Class CareDesk_PendingProcedure
             'Fetching the parameters from paramData dictionary which has already been fetched from the page from javascript
             Dim ProcDto As New NurseProcRequestDto
             ProcDto.ProcUsCode = paramData(i)("usercode")
-            ProcDto.ProcNurseRemarks = paramData(i)("Remark").Replace("'", "''")
+            ProcDto.ProcNurseRemarks = paramData(i)("Remark")
             ProcDto.ProcBmcSlno = paramData(i)("BmcSlno")
             ProcDto.ProcPdCode = paramData(i)("PdCode")
             ProcDto.ProcMark = CBool(paramData(i)("Select"))

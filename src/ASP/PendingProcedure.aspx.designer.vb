@@ -9,6 +9,7 @@ Imports System.Web.UI.WebControls
 Namespace ASP
 Public Class caredesk_pendingprocedure_aspx
     Inherits Global.CareDesk_PendingProcedure
+    Implements System.Web.SessionState.IRequiresSessionState
 
     Private Shared __initialized As Boolean
     Private Shared __stringResource As Object
@@ -639,7 +640,7 @@ Public Class caredesk_pendingprocedure_aspx
         __ctrl.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control10))
         __ctrl.ID = "updPanel1"
         __ctrl.UpdateMode = UpdatePanelUpdateMode.Conditional
-        CType(__ctrl, IAttributeAccessor).SetAttribute("style", "width: 100%;")
+        TryCast(CObj(__ctrl), IAttributeAccessor)?.SetAttribute("style", "width: 100%;")
         __BuildControl__control23(__ctrl.Triggers)
         Return __ctrl
     End Function
