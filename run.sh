@@ -20,9 +20,9 @@ dotnet build "$root/stubs/SignIn/SignIn.vbproj" -nologo -v q
 
 # The database: created with its schema and sample on first start; the tests always start from the sample.
 read -r version cluster _ < <(pg_lsclusters -h | head -n 1)
-pg_ctlcluster "$version" "$cluster" start 2>/dev/null || true
+pg_ctlcluster "$version" "$cluster" start >/dev/null 2>&1 || true
 sql() { runuser -u postgres -- psql -v ON_ERROR_STOP=1 -qtA "$@"; }
-[ "$mode" = test ] && sql -c "DROP DATABASE IF EXISTS caredesk"
+[ "$mode" = test ] && sql -c "DROP DATABASE IF EXISTS caredesk WITH (FORCE)"
 if [ -z "$(sql -c "SELECT 1 FROM pg_database WHERE datname = 'caredesk'")" ]; then
     [ -n "$(sql -c "SELECT 1 FROM pg_roles WHERE rolname = 'caredesk'")" ] || sql -c "CREATE ROLE caredesk LOGIN PASSWORD 'caredesk'"
     sql -c "CREATE DATABASE caredesk OWNER caredesk"

@@ -97,8 +97,8 @@ Public Class CareDesk_PendingProcedure
 
     End Sub
     Private Sub RunScript(Script As String)
-        'Registers a client script block to run on the page
-        ScriptManager.RegisterClientScriptBlock(Me, Me.GetType(), Guid.NewGuid().ToString(), Script, True)
+        'Registers a script to run on the page once its controls are there
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), Guid.NewGuid().ToString(), Script, True)
     End Sub
     <System.Web.Services.WebMethod()> _
     Public Shared Function LoadPendingRequest(paramData As Dictionary(Of String, String)) As String
