@@ -14,34 +14,18 @@ Namespace Cylaza.Mediware.CAS.Core
                 " JOIN procedure_master pm ON pm.pd_code = bp.pd_code JOIN app_user u ON u.dp_code = pm.dp_code" &
                 " JOIN patient p ON p.pt_no = b.pt_no JOIN doctor d ON d.do_code = b.do_code" &
                 " WHERE u.us_code = @user AND bp.bmc_nursmarked IS " & If(Filter = "C", "NOT NULL", "NULL")
-            If FromDate <> Nothing Then
-                Sql &= " AND " & DateColumn & "::date >= @fromdate"
-                Params.Add(New NpgsqlParameter("fromdate", NpgsqlTypes.NpgsqlDbType.Date) With {.Value = FromDate.Date})
-            End If
-            If ToDate <> Nothing Then
-                Sql &= " AND " & DateColumn & "::date <= @todate"
-                Params.Add(New NpgsqlParameter("todate", NpgsqlTypes.NpgsqlDbType.Date) With {.Value = ToDate.Date})
-            End If
-            If Not String.IsNullOrEmpty(PtNo) Then
-                Sql &= " AND b.pt_no = @ptno"
-                Params.Add(New NpgsqlParameter("ptno", PtNo))
-            End If
-            If Not String.IsNullOrEmpty(PtName) Then
-                Sql &= " AND p.ptc_ptname ILIKE '%' || @ptname || '%'"
-                Params.Add(New NpgsqlParameter("ptname", PtName))
-            End If
-            If Not String.IsNullOrEmpty(DoCode) Then
-                Sql &= " AND b.do_code = @docode"
-                Params.Add(New NpgsqlParameter("docode", DoCode))
-            End If
-            If Not String.IsNullOrEmpty(PdCode) Then
-                Sql &= " AND bp.pd_code = @pdcode"
-                Params.Add(New NpgsqlParameter("pdcode", PdCode))
-            End If
-            If Not String.IsNullOrEmpty(EntryFrom) Then
-                Sql &= " AND b.bmc_module = @module"
-                Params.Add(New NpgsqlParameter("module", EntryFrom))
-            End If
+            Dim AddFilter = Sub(Given As Boolean, Condition As String, Name As String, Value As Object)
+                                If Not Given Then Return
+                                Sql &= " AND " & Condition
+                                Params.Add(New NpgsqlParameter(Name, Value))
+                            End Sub
+            AddFilter(FromDate <> Nothing, DateColumn & "::date >= @fromdate", "fromdate", FromDate.Date)
+            AddFilter(ToDate <> Nothing, DateColumn & "::date <= @todate", "todate", ToDate.Date)
+            AddFilter(Not String.IsNullOrEmpty(PtNo), "b.pt_no = @ptno", "ptno", PtNo)
+            AddFilter(Not String.IsNullOrEmpty(PtName), "p.ptc_ptname ILIKE '%' || @ptname || '%'", "ptname", PtName)
+            AddFilter(Not String.IsNullOrEmpty(DoCode), "b.do_code = @docode", "docode", DoCode)
+            AddFilter(Not String.IsNullOrEmpty(PdCode), "bp.pd_code = @pdcode", "pdcode", PdCode)
+            AddFilter(Not String.IsNullOrEmpty(EntryFrom), "b.bmc_module = @module", "module", EntryFrom)
             Return DataAccess.GetDataTable(Sql & " ORDER BY LstDate, b.bmc_slno", Params)
         End Function
 
