@@ -189,7 +189,7 @@ Public Class CareDesk_PendingProcedure
                     SrcHead = SrcHead + "<th class='TableHead'>Bill Date</th>"
                 End If
 
-                SrcHead = SrcHead + "<th class='TableHead' style='style=white-space:initial'>Procedure</th>"
+                SrcHead = SrcHead + "<th class='TableHead' style='white-space:initial'>Procedure</th>"
                 SrcHead = SrcHead + "<th class='TableHead'>Doctor</th>"
                 SrcHead = SrcHead + "<th class='TableHead'>Doctor's remarks</th>"
                 SrcHead = SrcHead + "<th class='TableHead'>Remarks</th>"
@@ -206,7 +206,7 @@ Public Class CareDesk_PendingProcedure
                     SrcHead = SrcHead & "<td class='TableData'>" & Fun.GetDateString(Dtrow("LstDate"), "dd/MM/yyyy hh:mm:ss tt") & "</td>"
                     SrcHead = SrcHead + "<td class='TableData'>" & IIf(IsDBNull(Dtrow("PDC_DESC")), "", Dtrow("PDC_DESC")) & " <input type='hidden'id='hdnPdCode" & GRidCnt & "' value=" & Dtrow("pd_code") & " runat='server'></td>"
                     SrcHead = SrcHead + "<td class='TableData'>" & paramData("DocName") & "<input type='hidden' id='hdnBmcSlno" & GRidCnt & "' value=" & paramData("BmcSlno") & " runat='server' ></td>"
-                    SrcHead = SrcHead + "<td class='TableData' style='width: 25%;'>" & IIf(IsDBNull(Dtrow("remarks")), "", Dtrow("remarks")) & "</td>"
+                    SrcHead = SrcHead + "<td class='TableData' style='width: 25%;'>" & HttpUtility.HtmlEncode(IIf(IsDBNull(Dtrow("remarks")), "", Dtrow("remarks"))) & "</td>"
                     If Not IsDBNull(Dtrow("bmc_nursremark")) AndAlso Not String.IsNullOrEmpty(Dtrow("bmc_nursremark")) Then
                         NurseRemarks = Dtrow("bmc_nursremark").Replace("'", "&apos;")
                     End If
@@ -228,10 +228,10 @@ Public Class CareDesk_PendingProcedure
             SrcHead = SrcHead + "</div>"
             LoadPendingRequest = SrcHead
         Catch ex As Exception
-            Return Nothing
+            Throw
         End Try
     End Function
-    <System.Web.Services.WebMethod()> _
+    <System.Web.Services.WebMethod(EnableSession:=True)> _
     Public Shared Function Save(paramData As List(Of Dictionary(Of String, String))) As String
         Dim bllObj As New CareDeskBLL
         Dim Dt_Pat As New DataTable
@@ -244,9 +244,9 @@ Public Class CareDesk_PendingProcedure
         Fun = New GenFunction
         ChildDto = New List(Of NurseProcRequestDto)
         For i As Integer = 0 To paramData.Count - 1
-            'Fetching the parameters from paramData dictionary which has already been fetched from the page from javascript
+            'Fetching the parameters from paramData dictionary which has already been fetched from the page from javascript; the user comes from the session
             Dim ProcDto As New NurseProcRequestDto
-            ProcDto.ProcUsCode = paramData(i)("usercode")
+            ProcDto.ProcUsCode = HttpContext.Current.Session("UserCode")
             ProcDto.ProcNurseRemarks = paramData(i)("Remark")
             ProcDto.ProcBmcSlno = paramData(i)("BmcSlno")
             ProcDto.ProcPdCode = paramData(i)("PdCode")
@@ -255,7 +255,9 @@ Public Class CareDesk_PendingProcedure
 
             ChildDto.Add(ProcDto)
         Next
-        If ChildDto.Count > 0 Then
+        If String.IsNullOrEmpty(HttpContext.Current.Session("UserCode")) Then
+            Response = "Please sign in again"
+        ElseIf ChildDto.Count > 0 Then
             Response = CStr(bllObj.SaveNurseProcedureStatus(ChildDto, Filter))
         Else
             Response = "No procedure selected"

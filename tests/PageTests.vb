@@ -119,6 +119,7 @@ Public Class PageTests
         Assert.Contains(">30Y 2M/Female<", Pending)
         Assert.Contains("Suture Removal", Pending)
         Assert.Contains("Daily dressing, left foot", Pending)
+        Assert.Contains(">Remove if wound &lt;2 cm &amp; dry<", Pending)
 
         Dim Completed = Nurse.PageMethod("LoadPendingRequest", Bill("2", "C", ListedDate(Nurse.PostBack("btnSearch", New Dictionary(Of String, String) From {{"OptPending", "OptCompleted"}}), "OP00000015")))
         Assert.Contains("IM Injection", Completed)
@@ -131,6 +132,7 @@ Public Class PageTests
     Public Sub SaveMarksDoneAndReopens()
         Dim Nurse = Site.SignedIn("NURSE1", "?Module=IP")
         Assert.Equal("No procedure selected", Nurse.PageMethod("Save", New List(Of Object)))
+        Assert.Equal("Please sign in again", New Site().PageMethod("Save", New List(Of Object) From {Mark("3", "P002", "", True)}))
         Assert.Equal("1", Nurse.PageMethod("Save", New List(Of Object) From {Mark("3", "P002", "Patient's sutures out", True)}))
         Assert.Contains("No procedure is pending", Nurse.PageMethod("LoadPendingRequest", Bill("3", "P")))
 

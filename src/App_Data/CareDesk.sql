@@ -23,7 +23,7 @@ INSERT INTO bill VALUES (1, '2026-12-01 09:15:00', 'OP00000012', 'D001', 'OP'), 
     (3, '2026-12-05 10:00:00', 'IP00000003', 'D003', 'IP'), (4, '2026-12-02 11:00:00', 'OP00000015', 'D001', 'OP'),
     (5, '2026-12-06 08:45:00', 'IP00000003', 'D002', 'IP'), (6, '2026-12-04 16:20:00', 'OP00000020', 'D003', 'OP');
 INSERT INTO bill_procedure VALUES
-    (1, 'P001', 'Daily dressing, left foot', NULL, NULL, NULL), (1, 'P002', NULL, NULL, NULL, NULL),
+    (1, 'P001', 'Daily dressing, left foot', NULL, NULL, NULL), (1, 'P002', 'Remove if wound <2 cm & dry', NULL, NULL, NULL),
     (2, 'P003', 'Inj. Diclofenac 75 mg', '2026-12-03 15:00:05', 'Given, right gluteal', 'NURSE1'), (2, 'P001', NULL, NULL, NULL, NULL),
     (3, 'P002', 'Remove alternate sutures', NULL, NULL, NULL),
     (4, 'P101', NULL, NULL, NULL, NULL), (4, 'P102', 'Salbutamol', '2026-12-02 11:30:00', 'Done', 'NURSE2'),
