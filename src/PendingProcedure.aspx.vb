@@ -53,7 +53,6 @@ Public Class CareDesk_PendingProcedure
         Dim Fun As New GenFunction
         Dim FDate As Date
         Dim TDate As Date
-        Dim GenFun As New GenFunction
 
 
         If Txtptno.Value.Trim.Length > 0 Then
@@ -71,7 +70,7 @@ Public Class CareDesk_PendingProcedure
 
         If Not txtDoctor.Value = "" Then
             If hdndocode.Value = "" Then
-                GenFun.RunScript(Me, "ShowError('Warning','Please select a valid doctor'); $('#txtDoctor').focus(); ", False)
+                Fun.RunScript(Me, "ShowError('Warning','Please select a valid doctor'); $('#txtDoctor').focus(); ", False)
                 txtDoctor.Focus()
                 Exit Sub
             End If
@@ -79,7 +78,7 @@ Public Class CareDesk_PendingProcedure
 
         If Not txtProcedure.Value = "" Then
             If hdnPdCode.Value = "" Then
-                GenFun.RunScript(Me, "ShowError('Warning','Please select a valid procedure'); $('#txtProcedure').focus(); ", False)
+                Fun.RunScript(Me, "ShowError('Warning','Please select a valid procedure'); $('#txtProcedure').focus(); ", False)
                 txtProcedure.Focus()
                 Exit Sub
             End If
@@ -113,11 +112,10 @@ Public Class CareDesk_PendingProcedure
         Dim Bdate As Date
         Dim strAge As String
         Dim strSex As String
-        Dim fun1 As New GenFunction
         Dim objPat As New PatientBLL
         Dim NurseRemarks As String = String.Empty
         Try
-            fun1.ConvertToDate(paramData("BillDate"), Bdate, "dd/MM/yyyy hh:mm:ss tt")
+            Fun.ConvertToDate(paramData("BillDate"), Bdate, "dd/MM/yyyy hh:mm:ss tt")
             dt = bllObj.GetPendingProcedureList(paramData("filter"), Bdate, paramData("BmcSlno"))
             SrcHead = ""
             SrcHead += "<div id='dvPat'style='width:90%;margin-top: 0px;box-sizing: border-box;height:5%;'>"
